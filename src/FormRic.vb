@@ -8,7 +8,7 @@ Public Class FormRic
     ''' The form can't be created if this connection string name is missing from the config. One
     ''' connection serves every search.
     ''' </summary>
-    Dim ConnEvanet As New SqlClient.SqlConnection(Configuration.ConfigurationManager.ConnectionStrings("ObjectificationCA_IL.My.MySettings.EVANETConnectionString").ConnectionString)
+    Dim ConnEvanet As New SqlClient.SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("ObjectificationCA_IL.My.MySettings.EVANETConnectionString").ConnectionString)
     Dim VarMacSel As String
     Dim VarTrac As String
 
