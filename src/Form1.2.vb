@@ -61,6 +61,8 @@ Partial Public Class Form1
             ThLoopOPCrw = False
             ThLoopAcqNAI = False
 
+            ' Mono raises Closing on Application.Exit as well, so the confirmed exit stops refusing it.
+            RemoveHandler MyBase.Closing, AddressOf form1_Closing
             Application.Exit()
 
         End If

@@ -1,0 +1,6 @@
+#!/usr/bin/env bash
+# Builds everything and runs every test, under Mono and Xvfb, against PostgreSQL and the stand-ins.
+set -euo pipefail
+cd "$(dirname "$0")"
+bash scripts/setup.sh
+xvfb-run -a -s "-screen 0 1024x768x24" dotnet test tests
