@@ -74,6 +74,9 @@ Public Class FormRic
         DGV.DataSource = Nothing
         DGV.Rows.Clear()
         DGV.Columns.Clear()
+        ' Mono's grid throws when it sizes all cells while binding a new table, so sizing waits
+        ' until the table is bound, below.
+        DGV.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
 
         Dim MyTable = New DataTable
         Dim SqlString As String
@@ -117,7 +120,7 @@ Public Class FormRic
                 ' This value is pasted inside the LIKE pattern. It closes the first pattern and
                 ' adds a second condition, so RS12REWORKINNERLEAK is left out of the group. The
                 ' Case list below must repeat it character for character.
-                VarMacSel = "INNERLEAK%' and ID_Machine not like '%RS12"
+                VarMacSel = "INNERLEAK%' and SLS_OBJECTIFICATION.ID_Machine not like '%RS12"
             Case "GRUPPO REWORK"
                 VarMacSel = "REWORK"
             Case Else
@@ -202,7 +205,7 @@ Public Class FormRic
                 MyTable.Columns.Remove("Value 5")
             ' Must match the GRUPPO INNER LEAK fragment exactly; otherwise that group falls into
             ' Case Else and shows every column.
-            Case "RS1INNERLEAK", "RS2INNERLEAK", "INNERLEAK%' and ID_Machine not like '%RS12"
+            Case "RS1INNERLEAK", "RS2INNERLEAK", "INNERLEAK%' and SLS_OBJECTIFICATION.ID_Machine not like '%RS12"
                 MyTable.Columns.Remove("Pallet")
                 MyTable.Columns.Remove("Value 1")
                 MyTable.Columns.Remove("Value 2")
