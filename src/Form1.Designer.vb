@@ -114,7 +114,7 @@ Partial Class Form1
         '
         'LabelCONN
         '
-        Me.LabelCONN.AutoSize = True
+        Me.LabelCONN.AutoSize = False
         Me.LabelCONN.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer))
         Me.LabelCONN.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.LabelCONN.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
