@@ -251,7 +251,7 @@ Class Session
                     End While
                 End Using
             End Using
-        Catch ex As Exception When TypeOf ex Is NpgsqlException OrElse TypeOf ex Is NotSupportedException OrElse TypeOf ex Is InvalidOperationException OrElse TypeOf ex Is KeyNotFoundException
+        Catch ex As Exception
             answer = New Answer()
             answer.Error(50000, If(TryCast(ex, Npgsql.PostgresException)?.MessageText, ex.Message))
             answer.Write(Done(inner, DoneError, 0))
