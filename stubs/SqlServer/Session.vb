@@ -86,6 +86,7 @@ Class Session
 
     Private Function Login(data As BinaryReader) As Boolean
         Dim user = LoginText(data, 40), database = LoginText(data, 68)
+        Dim pgName = database.ToLowerInvariant()
         ' The password travels with each byte's nibbles swapped and then XORed with A5.
         data.BaseStream.Position = 44
         Dim at As Integer = data.ReadUInt16(), length As Integer = data.ReadUInt16()
@@ -100,11 +101,11 @@ Class Session
             SyncLock CreateLock
                 Using admin = New NpgsqlConnection(builder.ConnectionString)
                     admin.Open()
+                    builder.Database = pgName
                     Dim exists = New NpgsqlCommand("SELECT 1 FROM pg_database WHERE datname = @name", admin)
-                    exists.Parameters.AddWithValue("name", database.ToLowerInvariant())
+                    exists.Parameters.AddWithValue("name", pgName)
                     If exists.ExecuteScalar() Is Nothing Then
-                        Call New NpgsqlCommand("CREATE DATABASE " & database.ToLowerInvariant(), admin).ExecuteNonQuery()
-                        builder.Database = database.ToLowerInvariant()
+                        Call New NpgsqlCommand("CREATE DATABASE " & pgName, admin).ExecuteNonQuery()
                         Using created = New NpgsqlConnection(builder.ConnectionString)
                             created.Open()
                             Dim schema = Translate(IO.File.ReadAllText(Path.Combine(SchemaFolder, database & ".sql")), New List(Of String))
@@ -113,7 +114,6 @@ Class Session
                     End If
                 End Using
             End SyncLock
-            builder.Database = database.ToLowerInvariant()
             Pg = New NpgsqlConnection(builder.ConnectionString)
             Pg.Open()
         Catch ex As Exception
