@@ -228,4 +228,9 @@ Public Class FormRic
 
     End Sub
 
+    Private Sub FormRicPer_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        ' A reopened dialog makes the grid's handle again, which binds the last table: same fault.
+        DGV.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
+    End Sub
+
 End Class

@@ -91,6 +91,46 @@ Public Class SearchTests
     End Sub
 
     <Fact>
+    Public Sub RicercaDati_OpenedAgainFromTheMenu_DrawsAndFillsTheGrid()
+        Dim main = StartMain(NewTags()), dialog As FormRic = Nothing
+        Dim failures = New List(Of Exception), rows = New List(Of Integer)
+        Dim failed As Threading.ThreadExceptionEventHandler = Sub(sender, e) failures.Add(e.Exception)
+        AddHandler Application.ThreadException, failed
+        Try
+            For opening = 1 To 2
+                Dim timer = New Timer With {.Interval = 100}
+                AddHandler timer.Tick,
+                    Sub()
+                        dialog = Application.OpenForms.OfType(Of FormRic)().FirstOrDefault(Function(form) form.Modal)
+                        If dialog Is Nothing Then Return
+                        timer.Stop()
+                        Try
+                            ' The reopened grid shows the last results: drawing it must not fail.
+                            dialog.DGV.DrawToBitmap(New Drawing.Bitmap(dialog.DGV.Width, dialog.DGV.Height), dialog.DGV.ClientRectangle)
+                            dialog.DateTimeTo.Value = Day.AddDays(1)
+                            dialog.DateTimeFrom.Value = Day
+                            dialog.BottonCerca.PerformClick()
+                            dialog.DGV.DrawToBitmap(New Drawing.Bitmap(dialog.DGV.Width, dialog.DGV.Height), dialog.DGV.ClientRectangle)
+                            rows.Add(dialog.DGV.Rows.Cast(Of DataGridViewRow)().Count(Function(row) Not row.IsNewRow))
+                        Catch ex As Exception
+                            failures.Add(ex)
+                        End Try
+                        dialog.Close()
+                    End Sub
+                timer.Start()
+                main.RicercaDatiToolStripMenuItem.PerformClick()
+                timer.Dispose()
+            Next
+        Finally
+            RemoveHandler Application.ThreadException, failed
+            dialog?.Dispose()
+            StopMain(main)
+        End Try
+        Assert.Empty(failures)
+        Assert.Equal({9, 9}, rows)
+    End Sub
+
+    <Fact>
     Public Sub DatePickers_KeepFromNoLaterThanTo()
         Search.DateTimeFrom.Value = Day.AddDays(5)
         Assert.Equal(Day.AddDays(5), Search.DateTimeTo.Value)
