@@ -125,6 +125,8 @@ Public Class ChiudiTests
             End Sub)
         worker.Start()
         worker.Join()
+        ' Mono leaves Exit's quit message on this thread too: pumped here, it ends no later test's dialog.
+        Application.DoEvents()
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
