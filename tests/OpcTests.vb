@@ -65,11 +65,9 @@ Public Class OpcTests
         Play(Tags, "RS1_CORE_ASSY_OBJ_FROM_PLC_QR_CODE", "QR-RW-1" & vbLf)
         Play(Tags, "RS2_INNER_LEAK_OBJ_FROM_PLC_WIDTH_SPEC_VALUE", "77")
         Assert.True(WaitFor(Function() CStr(Field(Main, "RS1_CA_FRM_PLC_QR_CODE")) = "QR-RW-1" AndAlso CInt(Field(Main, "RS2_IL_FRM_PLC_WIDTH_SPEC_VALUE")) = 77, 3))
-        For Each line In {"RS1_CORE_ASSY", "RS2_CORE_ASSY", "RS1_INNER_LEAK", "RS2_INNER_LEAK"}
-            For Each name In {"_OBJ_TO_PLC_BITLIFE", "_OBJ_TO_PLC_DATA_RECEIVED"}
-                Assert.Contains(Item(Tags, line & name), {"True", "False"})
-            Next
-        Next
+        ' The write comes 100 ms after the read, so the eight written items are waited for too.
+        Dim written = From line In {"RS1_CORE_ASSY", "RS2_CORE_ASSY", "RS1_INNER_LEAK", "RS2_INNER_LEAK"} From name In {"_OBJ_TO_PLC_BITLIFE", "_OBJ_TO_PLC_DATA_RECEIVED"} Select Item(Tags, line & name)
+        Assert.True(WaitFor(Function() written.All(Function(value) value = "True" OrElse value = "False"), 3))
     End Sub
 
     <Fact>
