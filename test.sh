@@ -3,4 +3,5 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 bash scripts/setup.sh
-xvfb-run -a -s "-screen 0 1024x768x24" dotnet test tests
+# -noreset: the test host's first X connection closes at once; Xvfb resetting then may refuse Mono's.
+xvfb-run -a -s "-screen 0 1024x768x24 -noreset" dotnet test tests
