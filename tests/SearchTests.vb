@@ -95,6 +95,7 @@ Public Class SearchTests
         Dim main = StartMain(NewTags()), dialog As FormRic = Nothing
         Dim failures = New List(Of Exception), rows = New List(Of Integer)
         Dim failed As Threading.ThreadExceptionEventHandler = Sub(sender, e) failures.Add(e.Exception)
+        Dim draw = Sub(grid As DataGridView) grid.DrawToBitmap(New Drawing.Bitmap(grid.Width, grid.Height), grid.ClientRectangle)
         AddHandler Application.ThreadException, failed
         Try
             For opening = 1 To 2
@@ -106,11 +107,11 @@ Public Class SearchTests
                         timer.Stop()
                         Try
                             ' The reopened grid shows the last results: drawing it must not fail.
-                            dialog.DGV.DrawToBitmap(New Drawing.Bitmap(dialog.DGV.Width, dialog.DGV.Height), dialog.DGV.ClientRectangle)
+                            draw(dialog.DGV)
                             dialog.DateTimeTo.Value = Day.AddDays(1)
                             dialog.DateTimeFrom.Value = Day
                             dialog.BottonCerca.PerformClick()
-                            dialog.DGV.DrawToBitmap(New Drawing.Bitmap(dialog.DGV.Width, dialog.DGV.Height), dialog.DGV.ClientRectangle)
+                            draw(dialog.DGV)
                             rows.Add(dialog.DGV.Rows.Cast(Of DataGridViewRow)().Count(Function(row) Not row.IsNewRow))
                         Catch ex As Exception
                             failures.Add(ex)
