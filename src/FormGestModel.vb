@@ -34,6 +34,13 @@ Public Class FormGestModel
         ReadModel()
     End Sub
 
+    Private Sub FormGestModel_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        ' Mono keeps each closed message box in OwnedForms and takes it off at finalization, when the text boxes' fonts are gone.
+        For Each vForm As Form In OwnedForms
+            RemoveOwnedForm(vForm)
+        Next
+    End Sub
+
     Sub ReadModel()
 
         Dim dtMOD As DataTable = New DataTable
