@@ -47,10 +47,13 @@ Public Class FormGestModel
         Dim cmdreader As SqlDataReader
 
         Using cmdMOD As SqlCommand = New SqlCommand("SELECT * FROM [EVANET].[dbo].[SLS_MODEL] ORDER BY ID ASC", ConnEvanet)
-            ConnEvanet.Open()
-            cmdreader = cmdMOD.ExecuteReader
-            dtMOD.Load(cmdreader)
-            ConnEvanet.Close()
+            Try
+                ConnEvanet.Open()
+                cmdreader = cmdMOD.ExecuteReader
+                dtMOD.Load(cmdreader)
+            Finally
+                ConnEvanet.Close()
+            End Try
         End Using
 
         ' Columns are renamed by position, so the first three table columns must be the ID, part
@@ -86,24 +89,27 @@ Public Class FormGestModel
 
             Try
                 ' Insert replaces by code: any row with this ID is deleted first, then the new one
-                ' is added.
+                ' is added, in one transaction, so a failed insert keeps the old row.
                 Dim cmdDel As SqlCommand = New SqlCommand("DELETE FROM [dbo].[SLS_MODEL] WHERE Id = @Id", ConnEvanet)
                 cmdDel.Parameters.AddWithValue("@Id", vID)
                 ConnEvanet.Open()
+                cmdDel.Transaction = ConnEvanet.BeginTransaction()
                 cmdDel.ExecuteNonQuery()
-                ConnEvanet.Close()
 
-                ConnEvanet.Open()
-                Dim cmdIns As SqlCommand = New SqlCommand("INSERT INTO [dbo].[SLS_MODEL] (Id, Part_Number, Name) values (@Id, @PN, @NM)", ConnEvanet)
+                Dim cmdIns As SqlCommand = New SqlCommand("INSERT INTO [dbo].[SLS_MODEL] (Id, Part_Number, Name) values (@Id, @PN, @NM)", ConnEvanet, cmdDel.Transaction)
                 cmdIns.Parameters.AddWithValue("@Id", vID)
                 cmdIns.Parameters.AddWithValue("@PN", vPN)
                 cmdIns.Parameters.AddWithValue("@NM", vNM)
                 cmdIns.ExecuteNonQuery()
+                cmdIns.Transaction.Commit()
                 ConnEvanet.Close()
 
                 ReadModel()
             Catch ex As Exception
                 MessageBox.Show("Errore: " & ex.Message)
+            Finally
+                ' Closing also rolls back a transaction left open by a failure.
+                ConnEvanet.Close()
             End Try
         Else
             If TextBoxModPN.Text = "" Then
@@ -135,6 +141,8 @@ Public Class FormGestModel
             ReadModel()
         Catch ex As Exception
             MessageBox.Show("Errore: " & ex.Message)
+        Finally
+            ConnEvanet.Close()
         End Try
 
     End Sub

@@ -58,6 +58,16 @@ Public Class ModelTests
     End Sub
 
     <Fact>
+    Public Sub Replace_ThatTheTableRefuses_KeepsTheOldModelAndTheFormWorking()
+        Insert("12", "PN-0012", "Coil 12")
+        ' Name holds 20 characters.
+        Assert.StartsWith("Errore: ", Insert("12", "PN-0012", "Coil 12 of a new name"))
+        Assert.Equal("Coil 12", CStr(Assert.Single(Stored(12))("Name")))
+        Assert.Null(Insert("13", "PN-0013", "Coil 13"))
+        Assert.Single(Stored(13))
+    End Sub
+
+    <Fact>
     Public Sub MissingFields_AreNamedAndNothingIsStored()
         Assert.Equal("ID Non Valido", Insert("", "PN-0013", "Coil 13"))
         Models.TextBoxModID.Text = ""

@@ -1,5 +1,6 @@
 ' Stand-in for SQL Server: one client connection, speaking TDS 7.4 (PRELOGIN without encryption,
-' LOGIN7, SQL batches, sp_executesql calls) and running its statements on PostgreSQL.
+' LOGIN7, SQL batches, sp_executesql calls, local transactions) and running its statements on
+' PostgreSQL.
 
 Class Session
     Private ReadOnly Client As Net.Sockets.TcpClient
@@ -27,6 +28,7 @@ Class Session
                         data.ReadBytes(data.ReadInt32() - 4)
                         Send(Execute(Encoding.Unicode.GetString(data.ReadBytes(message.Length - CInt(data.BaseStream.Position))), New Dictionary(Of String, Object), False))
                     Case &H3 : Send(Rpc(data))
+                    Case &HE : Send(Transaction(data))
                     Case Else : Send(Done(&HFD, &H20, 0))
                 End Select
             Loop
@@ -168,6 +170,31 @@ Class Session
             parameters(names(k)) = values(k)
         Next
         Return Execute(CStr(values(0)), parameters, True)
+    End Function
+
+    ''' <summary>A transaction manager request: begin, commit or roll back the local transaction,
+    ''' answered with the ENVCHANGE that SqlClient waits for.</summary>
+    Private Function Transaction(data As BinaryReader) As Byte()
+        data.ReadBytes(data.ReadInt32() - 4)
+        Dim request = data.ReadUInt16()
+        Dim answer = New Answer()
+        Dim descriptor = BitConverter.GetBytes(1L)
+        Try
+            Call New NpgsqlCommand(If(request = 5, "BEGIN", If(request = 7, "COMMIT", "ROLLBACK")), Pg).ExecuteNonQuery()
+            ' 8: begun (new value the descriptor), 9: committed, 10: rolled back (old value it).
+            Dim type As Byte = If(request = 5, 8, If(request = 7, 9, 10))
+            answer.Write({&HE3, 11, 0, type})
+            answer.Write(CByte(If(type = 8, 8, 0)))
+            If type = 8 Then answer.Write(descriptor)
+            answer.Write(CByte(If(type = 8, 0, 8)))
+            If type <> 8 Then answer.Write(descriptor)
+        Catch ex As Exception
+            answer.Error(50000, If(TryCast(ex, Npgsql.PostgresException)?.MessageText, ex.Message))
+            answer.Write(Done(&HFD, DoneError, 0))
+            Return answer.ToArray()
+        End Try
+        answer.Write(Done(&HFD, 0, 0))
+        Return answer.ToArray()
     End Function
 
     ''' <summary>Reads one parameter's TYPE_INFO and value: the types that SqlClient sends for
