@@ -163,10 +163,14 @@ Public Class FormRic
             cmd.Parameters.Add("@DateTo", SqlDbType.DateTime).Value = DateTimeTo.Value.Date.Add(New TimeSpan(23, 59, 59))
             ' Added on every search; filters that don't reference it leave it unused.
             cmd.Parameters.AddWithValue("@QrCode", ComboBoxTrac.Text)
-            ConnEvanet.Open()
-            Dim reader = cmd.ExecuteReader()
-            MyTable.Load(reader)
-            ConnEvanet.Close()
+            Try
+                ConnEvanet.Open()
+                Dim reader = cmd.ExecuteReader()
+                MyTable.Load(reader)
+            Finally
+                ' A failed query leaves the connection closed too, for the next search.
+                ConnEvanet.Close()
+            End Try
         End Using
 
         ' Renaming by position relies on the SELECT column order; the Select Case below finds

@@ -132,6 +132,17 @@ Public Class SearchTests
     End Sub
 
     <Fact>
+    Public Sub ASearch_ThatFails_LeavesTheNextOneWorking()
+        Query("EVANET", "ALTER TABLE SLS_MODEL RENAME TO SLS_MODEL_AWAY")
+        Try
+            Assert.ThrowsAny(Of SqlException)(Function() Found("TUTTE LE MACCHINE"))
+        Finally
+            Query("EVANET", "ALTER TABLE SLS_MODEL_AWAY RENAME TO SLS_MODEL")
+        End Try
+        Assert.Equal(9, Found("TUTTE LE MACCHINE").Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub DatePickers_KeepFromNoLaterThanTo()
         Search.DateTimeFrom.Value = Day.AddDays(5)
         Assert.Equal(Day.AddDays(5), Search.DateTimeTo.Value)
