@@ -42,10 +42,11 @@ Partial Public Class Form1
     'Funzione che prende l'ora
     Public Function Shour() As String
         ' Builds the time as hh:mm:ss on a 24-hour clock, since Hour returns 0 to 23. Each part is
-        ' padded to two digits, so 9, 5 and 7 give "09:05:07".
-        Dim ora As Object = CStr(Hour(Now))
-        Dim minuti As Object = CStr(Minute(Now))
-        Dim secondi As Object = CStr(Second(Now))
+        ' padded to two digits, so 9, 5 and 7 give "09:05:07". All three come from one reading.
+        Dim nowTime As Date = Now
+        Dim ora As Object = CStr(Hour(nowTime))
+        Dim minuti As Object = CStr(Minute(nowTime))
+        Dim secondi As Object = CStr(Second(nowTime))
         If Len(ora) = 1 Then ora = "0" & ora
         If Len(minuti) = 1 Then minuti = "0" & minuti
         If Len(secondi) = 1 Then secondi = "0" & secondi
@@ -54,6 +55,8 @@ Partial Public Class Form1
 
     ' Funzione che connette l'OPC
     Private Sub OPC_Connect()
+        ' A connection already made is closed first, with its threads, so that none is left running.
+        OPC_Disconnect()
         ' Each call replaces opc_Server with a new server object.
         opc_Server = New OPCAutomation.OPCServer
         If opc_Server Is Nothing Then
@@ -244,9 +247,10 @@ Partial Public Class Form1
         ' clears it. This guard therefore also turns a repeated disconnect into a no-op.
         If opc_Server Is Nothing Then Exit Sub
         'FERMO IL THREAD
-        If ThrendProcess.IsAlive = True Then ThrendProcess.Abort()
-        If ThrendBitlife.IsAlive = True Then ThrendBitlife.Abort()
-        If ThrendOPCrw.IsAlive = True Then ThrendOPCrw.Abort()
+        ' The threads are Nothing when a tag failed to add before the connect started them.
+        If ThrendProcess?.IsAlive = True Then ThrendProcess.Abort()
+        If ThrendBitlife?.IsAlive = True Then ThrendBitlife.Abort()
+        If ThrendOPCrw?.IsAlive = True Then ThrendOPCrw.Abort()
         'ELIMINO IL GRUPPO E LO DISCONNETTO
         opc_Server.OPCGroups.RemoveAll()
         opc_Server.Disconnect()

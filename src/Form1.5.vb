@@ -16,6 +16,8 @@ Partial Public Class Form1
     Public Sub OPC_RW()
         'Thread OPC Read Write
         ThLoopOPCrw = True
+        ' A failed read or write is shown once the lock is released, so the other loops go on.
+        Dim ErrOPC As String = ""
         ' The server checks run only at the top of each pass, so a server that stops mid-cycle is
         ' only noticed on the next pass.
         Do
@@ -36,9 +38,10 @@ Partial Public Class Form1
                     ' 8 are read as well, but their values are overwritten before the write.
                     opc_Group.SyncRead(OPCAutomation.OPCDataSource.OPCDevice, 118, ServerHandles, Values, Errors, Qual, TimeValue)
                 Catch ex As Exception
-                    ' The dialog blocks this thread until it is closed. After a failed read, the
-                    ' assignments below still run with whatever Values already held.
-                    MessageBox.Show("OPC Read: " & ex.Message)
+                    ' The dialog, shown after the lock, blocks this thread until it is closed.
+                    ' After a failed read, the assignments below still run with whatever Values
+                    ' already held.
+                    ErrOPC = "OPC Read: " & ex.Message
                 End Try
 
                 '-------------
@@ -164,6 +167,8 @@ Partial Public Class Form1
                 RS2_IL_FRM_PLC_WIDTH_SPEC_VALUE = Values(118)
 
             End SyncLock
+            If ErrOPC <> "" Then MessageBox.Show(ErrOPC)
+            ErrOPC = ""
             '---------------------------
             ' Write Group
             System.Threading.Thread.Sleep(100)
@@ -189,10 +194,12 @@ Partial Public Class Form1
                     ' to the next pass.
                     opc_Group.SyncWrite(8, ServerHandles, Values, Errors)
                 Catch ex As Exception
-                    MessageBox.Show("OPC Write: " & ex.Message)
+                    ErrOPC = "OPC Write: " & ex.Message
                 End Try
 
             End SyncLock
+            If ErrOPC <> "" Then MessageBox.Show(ErrOPC)
+            ErrOPC = ""
             ' Both pauses are taken outside the lock, so other code that locks objlockdt can run
             ' between the read and the write.
             System.Threading.Thread.Sleep(100)

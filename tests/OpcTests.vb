@@ -61,6 +61,30 @@ Public Class OpcTests
     End Sub
 
     <Fact>
+    Public Sub Connetti_Again_LeavesNoEarlierLoopRunning()
+        Dim earlier = {"ThrendOPCrw", "ThrendBitlife", "ThrendProcess"}.Select(Function(name) CType(Field(Main, name), Threading.Thread)).ToList()
+        Main.ConnettiToolStripMenuItem.PerformClick()
+        Assert.Equal("CONNESSO", Main.LabelCONN.Text)
+        Assert.True(WaitFor(Function() earlier.All(Function(worker) Not worker.IsAlive), 3))
+    End Sub
+
+    <Fact>
+    Public Sub AFailedWrite_IsShownWhileTheOtherLoopsGoOn()
+        Dim box = Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+        Directory.Delete(Tags, True)
+        Try
+            Assert.True(WaitFor(Function() box() IsNot Nothing, 3))
+            Assert.StartsWith("OPC Write: ", CStr(Field(box(), "msgbox_text")))
+            Dim bit = CBool(Field(Main, "RS1_CA_TO_PLC_BITLIFE"))
+            Assert.True(WaitFor(Function() CBool(Field(Main, "RS1_CA_TO_PLC_BITLIFE")) <> bit, 2))
+        Finally
+            Directory.CreateDirectory(Tags)
+            box()?.Invoke(Sub() box().DialogResult = DialogResult.OK)
+        End Try
+        Assert.True(WaitFor(Function() box() Is Nothing, 3))
+    End Sub
+
+    <Fact>
     Public Sub ReadWriteCycle_CarriesTheItemsBothWays()
         Play(Tags, "RS1_CORE_ASSY_OBJ_FROM_PLC_QR_CODE", "QR-RW-1" & vbLf)
         Play(Tags, "RS2_INNER_LEAK_OBJ_FROM_PLC_WIDTH_SPEC_VALUE", "77")
