@@ -285,9 +285,10 @@ Partial Public Class Form1
                 ' retrying.
                 Thread.Sleep(110000)
             End Try
-            ' New records are polled every 10 s.
+            ' New records are polled every 10 s. A worker that Abilita has since replaced stops
+            ' here, although the new worker has set the flag again.
             Thread.Sleep(10000)
-        Loop While ThLoopAcqNAI = True
+        Loop While ThLoopAcqNAI = True And ThrendAcqNAI Is Thread.CurrentThread
     End Sub
 #End Region
 

@@ -75,6 +75,13 @@ Public Class NaiTests
         Assert.False(Main.AbilitaAcquisizioneToolStripMenuItem.Enabled)
         Assert.True(Main.DisabilitaAcquisizioneToolStripMenuItem.Enabled)
         Assert.True(WaitFor(Function() Copied("CORE1").Length = 1, 5))
+
+        ' Off and on again within the worker's sleep: the earlier worker ends, the new one goes on.
+        Dim earlier = CType(Field(Main, "ThrendAcqNAI"), Threading.Thread)
+        Main.DisabilitaAcquisizioneToolStripMenuItem.PerformClick()
+        Main.AbilitaAcquisizioneToolStripMenuItem.PerformClick()
+        Assert.True(WaitFor(Function() Not earlier.IsAlive, 15))
+        Assert.True(CType(Field(Main, "ThrendAcqNAI"), Threading.Thread).IsAlive)
     End Sub
 
     <Fact>
