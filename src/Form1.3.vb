@@ -201,8 +201,8 @@ Partial Public Class Form1
                 If RS1_IL_FRM_PLC_DATA_READY = True And RS1_IL_TO_PLC_DATA_RCV = False Then
                     ' Each inner leak record is written to two tables, SLS_NAI_OBJ_INNER_LEAK and
                     ' then OBJ_RS_INNER_LEAK, with a separate Open, insert and Close for each.
-                    ' There is no transaction between them, so one row can be stored without the
-                    ' other.
+                    ' There is no transaction between them: the second runs only once the first
+                    ' has stored its row, so a failure of the second leaves the first row alone.
                     il1idmachine = "RS1_INNER_LEAK"
                     ' All measurement values are copied here, although only QR code, part number
                     ' and scrap code go into the first table. The rest are used by the second
@@ -280,11 +280,13 @@ Partial Public Class Form1
                     ' OBJ_RS_INNER_LEAK, so both tables carry the same value for one record.
                     MyCommandIL1.Parameters.AddWithValue("@Cod_Result", ToSqlParameterValue(il1ilcodscrap))
                     ' The labels set in this Try are overwritten by the Try of the second insert
-                    ' below. What stays on screen reflects the second insert: a failure in the
-                    ' first shows only until the second one runs.
+                    ' below, which runs only after this one stored the record, so a failure here
+                    ' stays on screen.
+                    Dim StoredIL1 As Boolean = False
                     Try
                         ConnEvanet.Open()
                         MyCommandIL1.ExecuteNonQuery()
+                        StoredIL1 = True
                         LabelIDTIL1.Text = DateTime.Now
                         LabelIDTIL1.BackColor = Color.FromArgb(128, 255, 128)
                         LabelIQRIL1.Text = il1qrcode
@@ -349,7 +351,7 @@ Partial Public Class Form1
                         ' again just below.
                         ConnEvanet.Close()
                     End Try
-                    ' This runs even when the first insert failed. The query has 48 columns and 48
+                    ' Built even when the first insert failed. The query has 48 columns and 48
                     ' placeholders in the same order, and each placeholder needs a matching
                     ' parameter below. The DIM_MEASURE values land in the Meas_Dist_* columns, not
                     ' in Meas_Height_* or Meas_Width_*.
@@ -512,6 +514,7 @@ Partial Public Class Form1
                     ' The success branch repeats the label updates of the first insert, so after
                     ' both inserts the screen shows green only if this second insert succeeded.
                     Try
+                        If Not StoredIL1 Then Exit Try
                         ConnEvanet.Open()
                         MyCommandIL1OBJ.ExecuteNonQuery()
                         ' The displayed time is when the second insert finished.
@@ -647,9 +650,11 @@ Partial Public Class Form1
                     MyCommandIL2.Parameters.AddWithValue("@QR_Code", ToSqlParameterValue(il2qrcode))
                     MyCommandIL2.Parameters.AddWithValue("@Cod_Mod", ToSqlParameterValue(il2codmod))
                     MyCommandIL2.Parameters.AddWithValue("@Cod_Result", ToSqlParameterValue(il2ilcodscrap))
+                    Dim StoredIL2 As Boolean = False
                     Try
                         ConnEvanet.Open()
                         MyCommandIL2.ExecuteNonQuery()
+                        StoredIL2 = True
                         LabelIDTIL2.Text = DateTime.Now
                         LabelIDTIL2.BackColor = Color.FromArgb(128, 255, 128)
                         LabelIQRIL2.Text = il2qrcode
@@ -853,6 +858,7 @@ Partial Public Class Form1
                     MyCommandIL2OBJ.Parameters.AddWithValue("@Meas_Dist_Width_Val", ToSqlParameterValue(il2ildimmswdtval))
                     MyCommandIL2OBJ.Parameters.AddWithValue("@Scrap_Code", ToSqlParameterValue(il2ilcodscrap))
                     Try
+                        If Not StoredIL2 Then Exit Try
                         ConnEvanet.Open()
                         MyCommandIL2OBJ.ExecuteNonQuery()
                         LabelIDTIL2.Text = DateTime.Now

@@ -62,9 +62,8 @@ Public Class RecordTests
         Assert.Equal("QR-CA2-" & Run, Main.LabelIQRCA2.Text)
     End Sub
 
-    <Fact>
-    Public Sub InnerLeakParts_CarryEveryMeasure()
-        ' Each item and the OBJ_RS_INNER_LEAK column it lands in.
+    ''' <summary>Each inner leak item and the OBJ_RS_INNER_LEAK column it lands in.</summary>
+    Private Shared Function InnerLeakColumns() As Dictionary(Of String, String)
         Dim columns = New Dictionary(Of String, String) From {
             {"PART_NUMBER", "Cod_Mod"}, {"SERIAL_NO", "Serial_Number"}, {"COD_SCRAP", "Scrap_Code"},
             {"HEIGHT_MAIN_RESULT", "Meas_Height_Main_Res"}, {"HEIGHT_SPEC_VALUE", "Meas_Height_Spec_Val"},
@@ -84,6 +83,12 @@ Public Class RecordTests
             columns.Add("WIDTH_" & n & "_RESULT", "Meas_Width_" & n & "_Res")
             columns.Add("WIDTH_" & n & "_VALUE", "Meas_Width_" & n & "_Val")
         Next
+        Return columns
+    End Function
+
+    <Fact>
+    Public Sub InnerLeakParts_CarryEveryMeasure()
+        Dim columns = InnerLeakColumns()
         Dim results = New Dictionary(Of String, Integer) From {
             {"HEIGHT_MAIN_RESULT", 1}, {"WIDTH_MAIN_RESULT", 2}, {"DIM_MEASURE_MAIN_RESULT", 1}, {"VACUUM_MAIN_RESULT", 2}, {"IL_CHECK_MAIN_RESULT", 3}}
 
@@ -113,6 +118,23 @@ Public Class RecordTests
             Assert.Equal({qrCode, CStr(expected("Scrap_Code"))}, {shown("IQR"), shown("ISC")})
             Withdraw(line)
         Next
+    End Sub
+
+    <Fact>
+    Public Sub AnInnerLeakPart_ThatTheFirstTableRefuses_ShowsErroreDBAndGoesToNeither()
+        Dim qrCode = "QR-IL1-" & Run
+        For Each name In InnerLeakColumns().Keys
+            Play(Tags, "RS1_INNER_LEAK_OBJ_FROM_PLC_" & name, 1)
+        Next
+        Play(Tags, "RS1_INNER_LEAK_OBJ_FROM_PLC_QR_CODE", qrCode)
+        Query("EVANET", "ALTER TABLE SLS_NAI_OBJ_INNER_LEAK RENAME TO SLS_NAI_OBJ_INNER_LEAK_AWAY")
+        Try
+            Announce("RS1_INNER_LEAK")
+        Finally
+            Query("EVANET", "ALTER TABLE SLS_NAI_OBJ_INNER_LEAK_AWAY RENAME TO SLS_NAI_OBJ_INNER_LEAK")
+        End Try
+        Assert.Equal("Errore DB", Main.LabelIDTIL1.Text)
+        Assert.Empty(Query("EVANET", "SELECT id FROM OBJ_RS_INNER_LEAK WHERE QR_Code = @p0", qrCode).Select())
     End Sub
 
     <Fact>
