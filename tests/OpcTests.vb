@@ -79,7 +79,8 @@ Public Class OpcTests
             Assert.True(WaitFor(Function() CBool(Field(Main, "RS1_CA_TO_PLC_BITLIFE")) <> bit, 2))
         Finally
             Directory.CreateDirectory(Tags)
-            box()?.Invoke(Sub() box().DialogResult = DialogResult.OK)
+            Dim shown = box()
+            shown?.Invoke(Sub() shown.DialogResult = DialogResult.OK)
         End Try
         Assert.True(WaitFor(Function() box() Is Nothing, 3))
     End Sub

@@ -177,23 +177,21 @@ Class Session
     Private Function Transaction(data As BinaryReader) As Byte()
         data.ReadBytes(data.ReadInt32() - 4)
         Dim request = data.ReadUInt16()
-        Dim answer = New Answer()
-        Dim descriptor = BitConverter.GetBytes(1L)
+        Dim answer = New Answer(), status As Short = 0
         Try
-            Call New NpgsqlCommand(If(request = 5, "BEGIN", If(request = 7, "COMMIT", "ROLLBACK")), Pg).ExecuteNonQuery()
-            ' 8: begun (new value the descriptor), 9: committed, 10: rolled back (old value it).
-            Dim type As Byte = If(request = 5, 8, If(request = 7, 9, 10))
-            answer.Write({&HE3, 11, 0, type})
-            answer.Write(CByte(If(type = 8, 8, 0)))
-            If type = 8 Then answer.Write(descriptor)
-            answer.Write(CByte(If(type = 8, 0, 8)))
-            If type <> 8 Then answer.Write(descriptor)
+            Dim begun = request = 5, descriptor = BitConverter.GetBytes(1L)
+            Call New NpgsqlCommand(If(begun, "BEGIN", If(request = 7, "COMMIT", "ROLLBACK")), Pg).ExecuteNonQuery()
+            ' ENVCHANGE 8 (begun) has the descriptor as its new value, 9 (committed) and 10 (rolled
+            ' back) as their old one.
+            answer.Write({&HE3, 11, 0, CByte(If(begun, 8, If(request = 7, 9, 10))), CByte(If(begun, 8, 0))})
+            If begun Then answer.Write(descriptor)
+            answer.Write(CByte(If(begun, 0, 8)))
+            If Not begun Then answer.Write(descriptor)
         Catch ex As Exception
             answer.Error(50000, If(TryCast(ex, Npgsql.PostgresException)?.MessageText, ex.Message))
-            answer.Write(Done(&HFD, DoneError, 0))
-            Return answer.ToArray()
+            status = DoneError
         End Try
-        answer.Write(Done(&HFD, 0, 0))
+        answer.Write(Done(&HFD, status, 0))
         Return answer.ToArray()
     End Function
 
