@@ -12,7 +12,7 @@ Public Class FormRic
     Dim VarMacSel As String
     Dim VarTrac As String
 
-    Private Sub FormRicPer_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FormRic_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' Carico drop-down macchine
         ComboBoxMacchina.Items.Clear()
@@ -232,7 +232,7 @@ Public Class FormRic
 
     End Sub
 
-    Private Sub FormRicPer_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub FormRic_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         ' A reopened dialog makes the grid's handle again, which binds the last table: same fault.
         DGV.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
     End Sub
