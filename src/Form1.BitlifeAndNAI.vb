@@ -1,17 +1,7 @@
-Imports System.ComponentModel
 Imports System.Data.SqlClient
-Imports System.Reflection.Emit
 Imports System.Threading
-Imports System.Threading.Timer
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
-
-    'Counter per scarto
-
-    'Lettura bitlife
-
-    'Richiesto da Progettazione Windows Form
-
 
 #Region "Funzioni"
     ''' <summary>

@@ -1,9 +1,6 @@
 Imports OPCAutomation
 Imports System.Configuration
-Imports Pen = System.Drawing.Pen
 Imports System.Data.SqlClient
-Imports System.Security.Cryptography
-Imports System.Math
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 

@@ -12,16 +12,12 @@ Partial Public Class Form1
 
     Dim opc_Groups As OPCGroups
 
-    'SQL DECLARATION VARIABLES
-
     'THREAD DECLARATION VARIABLES
 
     Dim ThrendOPCrw, ThrendBitlife, ThrendProcess, ThrendAcqNAI As Thread
 
     'LOOP THREAD VARIABLES
     Dim ThLoopOPCrw, ThLoopBitLife, ThLoopProcess, ThLoopAcqNAI As Boolean
-
-    'LOCK VARIABLES
 
     'VARIABLES FOR  PARTICULAR COLLECTIONS AND DATATABLE ELIORDB
 
